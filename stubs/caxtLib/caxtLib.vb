@@ -5,7 +5,9 @@
 Public Class clConn
 
     Private Function conectar(banco As String) As SqliteConnection
-        Dim conn As New SqliteConnection(ConfigurationManager.ConnectionStrings(banco).ConnectionString)
+        ' Read from the program's .config file itself, which System.Web's configuration can't hide.
+        Dim config = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
+        Dim conn As New SqliteConnection(config.ConnectionStrings.ConnectionStrings(banco).ConnectionString)
         conn.Open()
         Return conn
     End Function

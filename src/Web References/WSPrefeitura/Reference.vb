@@ -9,7 +9,9 @@ Namespace WSPrefeitura
 
         Public Sub New()
             MyBase.New()
-            Me.Url = ConfigurationManager.AppSettings("WSPrefeitura")
+            ' Read from the program's .config file itself: once the SOAP client has loaded System.Web's
+            ' configuration, Mono's ConfigurationManager.AppSettings no longer sees it in a test host.
+            Me.Url = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings("WSPrefeitura").Value
         End Sub
 
         <SoapDocumentMethod("http://tempuri.org/getToken", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/")>

@@ -1,0 +1,128 @@
+' Mono's Windows Forms crashes the test host when forms are used from parallel tests.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The jobs through the program's own forms, against the stand-ins that stubs/run starts (the
+''' NFS-e service and the directory) and a fresh copy of the sample RM database.
+''' </summary>
+Public Class FormsTests
+    Implements IDisposable
+
+    Private ReadOnly ws As New NFSePresconInformatica
+
+    Public Sub New()
+        RecriarBanco()
+    End Sub
+
+    Private Shared Sub RecriarBanco()
+        Dim script = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/caxtLib/CorporeRM.sql")
+        Call New clConn().execSqlUpdate(File.ReadAllText(script), "RM")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each aberto In Application.OpenForms.Cast(Of Form).ToList()
+            aberto.Dispose()
+        Next
+    End Sub
+
+    Private Shared Function Pendentes() As DataTable
+        Return New clConn().consultarTMOVNFEstacionamento()
+    End Function
+
+    ''' <summary>Pumps the test thread's messages, which the forms' workers invoke, until the condition holds.</summary>
+    Private Shared Sub Aguardar(condicao As Func(Of Boolean))
+        Dim limite = Date.Now.AddSeconds(60)
+        While Not condicao() AndAlso Date.Now < limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.True(condicao(), "timed out")
+    End Sub
+
+    ''' <summary>Waits until Form1's worker has finished: spinner hidden, both buttons enabled again.</summary>
+    Private Shared Sub AguardarForm1(f As Form1)
+        Aguardar(Function() Not f.progAtualizarPendentes.Visible AndAlso f.btnConsultarNFS.Enabled AndAlso f.btnIntegrar.Enabled)
+    End Sub
+
+    Private Shared Function AbrirForm1() As Form1
+        Dim f = Global.importaNFZennotia.My.MyProject.Forms.Form1
+        f.Show()
+        AguardarForm1(f)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub J1_Login_of_a_finance_member_opens_Form1_and_hides_frmAuth()
+        Dim auth = Global.importaNFZennotia.My.MyProject.Forms.frmAuth
+        auth.Show()
+        auth.btnLogin.PerformClick()
+        Dim f = Global.importaNFZennotia.My.MyProject.Forms.Form1
+        Assert.True(f.Visible)
+        Assert.False(auth.Visible)
+        AguardarForm1(f)
+    End Sub
+
+    <Fact>
+    Public Sub J2_Load_shows_the_services_answers_and_the_pending_invoices()
+        Dim f = AbrirForm1()
+        Assert.Equal(ws.getActivity(f.lblToken.Text), f.lblAtividade.Text)
+        Assert.Equal(ws.getNextInvoice(f.lblToken.Text), f.txtNumProxNF.Text)
+        Dim notas = Pendentes()
+        Assert.Equal(3, notas.Rows.Count)
+        Assert.Equal(3, f.dtgNFS.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        Assert.Equal("3", f.lblQtdNfs.Text)
+        Assert.Equal("R$ " & String.Format("{0:0.00}", notas.Compute("SUM(valorTotalNota)", "")), f.lblNFSoma.Text)
+    End Sub
+
+    <Fact>
+    Public Sub J3_Integrar_sends_and_marks_each_invoice_and_a_refused_one_stops_the_batch()
+        Dim f = AbrirForm1()
+        f.btnIntegrar.PerformClick()
+        AguardarForm1(f)
+        Assert.Equal(0, Pendentes().Rows.Count)
+        Assert.Equal("0", f.lblQtdNfs.Text)
+        Assert.Equal(ws.getNextInvoice(ws.getToken("<USUARIO>", "<SENHA>")), f.txtNumProxNF.Text)
+
+        ' The same invoices pending again: the service refuses the first as already received.
+        RecriarBanco()
+        f.btnIntegrar.PerformClick()
+        AguardarForm1(f)
+        Assert.StartsWith("NF Não Enviada com sucesso: Nota 101 recusada", f.txtResultIntegracao.Text)
+        Assert.Equal(3, Pendentes().Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub J4_Voltar_changes_nothing_and_Salvar_marks_the_invoice_exported()
+        Dim voltar As New btnVoltar("101", "101")
+        voltar.Show()
+        voltar.MetroButton1.PerformClick()
+        Assert.Equal(3, Pendentes().Rows.Count)
+
+        Dim salvar As New btnVoltar("102", "102")
+        salvar.Show()
+        Assert.Equal("Editando NF: 102", salvar.Text)
+        salvar.btnSalvarAlteracoesNF.PerformClick()
+        Assert.True(salvar.IsDisposed)
+        Assert.True(Global.importaNFZennotia.My.MyProject.Forms.Form1.Visible)
+        Assert.DoesNotContain("102", Pendentes().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NumeroNota"))))
+        Assert.Equal(2, Pendentes().Rows.Count)
+        AguardarForm1(Global.importaNFZennotia.My.MyProject.Forms.Form1)
+    End Sub
+
+    <Fact>
+    Public Sub J5_the_link_at_the_top_right_closes_the_programs_forms()
+        Dim f = AbrirForm1()
+        f.MetroLink1.PerformClick()
+        Assert.True(f.IsDisposed)
+        Assert.Equal(0, Application.OpenForms.Count)
+    End Sub
+
+    <Fact>
+    Public Sub JsonSerializer_writes_dates_with_a_plus_offset_as_yyyy_MM_dd()
+        Dim local = Form1.JsonSerializer(Of Date)(New Date(2026, 12, 1, 10, 0, 0, DateTimeKind.Local))
+        Dim utc = Form1.JsonSerializer(Of Date)(New Date(2026, 12, 1, 10, 0, 0, DateTimeKind.Utc))
+        Assert.Equal("""2026-12-01""", local)
+        Assert.Matches("^""\\/Date\(\d+\)\\/""$", utc)
+    End Sub
+
+End Class
