@@ -39,9 +39,9 @@ Public Class FormsTests
         Assert.True(condicao(), "timed out")
     End Sub
 
-    ''' <summary>Waits until Form1's worker has finished: spinner hidden, both buttons enabled again.</summary>
+    ''' <summary>Waits until Form1's workers (loading, sending) have finished.</summary>
     Private Shared Sub AguardarForm1(f As Form1)
-        Aguardar(Function() Not f.progAtualizarPendentes.Visible AndAlso f.btnConsultarNFS.Enabled AndAlso f.btnIntegrar.Enabled)
+        Aguardar(Function() Not f.BackgroundWorker2.IsBusy AndAlso Not f.workerEnviaNF.IsBusy)
     End Sub
 
     Private Shared Function AbrirForm1() As Form1
@@ -60,6 +60,28 @@ Public Class FormsTests
         Assert.True(f.Visible)
         Assert.False(auth.Visible)
         AguardarForm1(f)
+    End Sub
+
+    <Fact>
+    Public Sub J1_Login_of_a_user_outside_the_finance_group_is_refused_and_closes_frmAuth()
+        Dim mensagens As New List(Of String)
+        Using fechar As New Timer With {.Interval = 200}
+            AddHandler fechar.Tick, Sub()
+                                        For Each caixa In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "Erro de Autenticação").ToList()
+                                            mensagens.Add(caixa.Text)
+                                            caixa.Close()
+                                        Next
+                                    End Sub
+            fechar.Start()
+            Dim auth = Global.importaNFZennotia.My.MyProject.Forms.frmAuth
+            ' Mono reads the user name once per process, so the directory's other user is set on the form.
+            GetType(frmAuth).GetField("strUser", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(auth, "visitante")
+            auth.Show()
+            auth.btnLogin.PerformClick()
+            Assert.Single(mensagens)
+            Assert.True(auth.IsDisposed)
+            Assert.Empty(Application.OpenForms.OfType(Of Form1)())
+        End Using
     End Sub
 
     <Fact>
@@ -91,22 +113,33 @@ Public Class FormsTests
         Assert.Equal(3, Pendentes().Rows.Count)
     End Sub
 
+    ''' <summary>Clicks the row header of the grid's given row, as the mouse does.</summary>
+    Private Shared Function AbrirNota(f As Form1, linha As Integer) As btnVoltar
+        Dim area = f.dtgNFS.GetRowDisplayRectangle(linha, False)
+        Dim clique As New MouseEventArgs(MouseButtons.Left, 1, f.dtgNFS.RowHeadersWidth \ 2, area.Y + area.Height \ 2, 0)
+        For Each evento In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dtgNFS, {clique})
+        Next
+        Return Application.OpenForms.OfType(Of btnVoltar)().Single()
+    End Function
+
     <Fact>
-    Public Sub J4_Voltar_changes_nothing_and_Salvar_marks_the_invoice_exported()
-        Dim voltar As New btnVoltar("101", "101")
-        voltar.Show()
+    Public Sub J4_a_row_header_opens_the_invoice_Voltar_changes_nothing_and_Salvar_marks_it_exported()
+        Dim f = AbrirForm1()
+        Dim voltar = AbrirNota(f, 0)
+        Assert.Equal("Editando NF: 101", voltar.Text)
+        Assert.False(f.Visible)
         voltar.MetroButton1.PerformClick()
+        Assert.True(f.Visible)
         Assert.Equal(3, Pendentes().Rows.Count)
 
-        Dim salvar As New btnVoltar("102", "102")
-        salvar.Show()
+        Dim salvar = AbrirNota(f, 1)
         Assert.Equal("Editando NF: 102", salvar.Text)
         salvar.btnSalvarAlteracoesNF.PerformClick()
         Assert.True(salvar.IsDisposed)
-        Assert.True(Global.importaNFZennotia.My.MyProject.Forms.Form1.Visible)
+        Assert.True(f.Visible)
         Assert.DoesNotContain("102", Pendentes().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NumeroNota"))))
         Assert.Equal(2, Pendentes().Rows.Count)
-        AguardarForm1(Global.importaNFZennotia.My.MyProject.Forms.Form1)
     End Sub
 
     <Fact>
@@ -119,9 +152,15 @@ Public Class FormsTests
 
     <Fact>
     Public Sub JsonSerializer_writes_dates_with_a_plus_offset_as_yyyy_MM_dd()
-        Dim local = Form1.JsonSerializer(Of Date)(New Date(2026, 12, 1, 10, 0, 0, DateTimeKind.Local))
-        Dim utc = Form1.JsonSerializer(Of Date)(New Date(2026, 12, 1, 10, 0, 0, DateTimeKind.Utc))
-        Assert.Equal("""2026-12-01""", local)
+        Dim data As New Date(2026, 12, 1, 10, 0, 0, DateTimeKind.Local)
+        Dim local = Form1.JsonSerializer(Of Date)(data)
+        Dim utc = Form1.JsonSerializer(Of Date)(data.ToUniversalTime())
+        ' A local date carries the machine's offset; only a "+" one (UTC and east of it) is rewritten.
+        If TimeZoneInfo.Local.GetUtcOffset(data) >= TimeSpan.Zero Then
+            Assert.Equal("""2026-12-01""", local)
+        Else
+            Assert.Matches("^""\\/Date\(\d+-\d+\)\\/""$", local)
+        End If
         Assert.Matches("^""\\/Date\(\d+\)\\/""$", utc)
     End Sub
 
