@@ -103,7 +103,7 @@ Public Class Form1
             lblAtividade.Invoke(Sub() lblAtividade.Text = strAtividade)
             txtNumProxNF.Invoke(Sub() txtNumProxNF.Text = strNumProxNF)
         Catch ex As Exception
-            MetroFramework.MetroMessageBox.Show(Me, "ERRO AO ABRIR CONEXÃO COM PREFEITURA - " & ex.Message, "Erro comunicação Prefeitura", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Invoke(Sub() MetroFramework.MetroMessageBox.Show(Me, "ERRO AO ABRIR CONEXÃO COM PREFEITURA - " & ex.Message, "Erro comunicação Prefeitura", MessageBoxButtons.OK, MessageBoxIcon.Error))
         End Try
 
         Dim qtdNFs As Integer
@@ -132,7 +132,7 @@ Public Class Form1
             somaInicial = lblNFSoma.Invoke(Function() CDec(Replace((lblNFSoma.Text), "R$ ", "")))
 
         Catch ex As Exception
-            MetroFramework.MetroMessageBox.Show(Me, "ERRO AO PREENCHER GRID - " & ex.Message, "Erro comunicação Prefeitura", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Invoke(Sub() MetroFramework.MetroMessageBox.Show(Me, "ERRO AO PREENCHER GRID - " & ex.Message, "Erro comunicação Prefeitura", MessageBoxButtons.OK, MessageBoxIcon.Error))
         End Try
 
         If qtdNFs > 0 Then
@@ -270,15 +270,13 @@ Public Class Form1
                 If strResultado.Contains("Sucesso") Then
                     setText("NF Enviada com sucesso")
 
-                    ' With 4 invoices left the bar is set to 25; with 3 left it is set to 100/3,
-                    ' about 33.
-                    prgBar.Invoke(Sub() prgBar.Value = (100 / qtdNFSenviar))
-                    lblToken.Invoke(Sub()
-                                        ' A fresh token is fetched after every accepted invoice,
-                                        ' before the wait loop and the next setInvoice.
-                                        strToken = ws.getToken("<USUARIO>", "<SENHA>")
-                                        lblToken.Text = strToken
-                                    End Sub)
+                    ' The bar shows the share of the batch sent: the first of 4 invoices sets it to
+                    ' 25, the second to 50.
+                    prgBar.Invoke(Sub() prgBar.Value = (100 * (dt.Rows.Count - qtdNFSenviar + 1) / dt.Rows.Count))
+                    ' A fresh token is fetched after every accepted invoice, before the wait loop
+                    ' and the next setInvoice.
+                    strToken = ws.getToken("<USUARIO>", "<SENHA>")
+                    lblToken.Invoke(Sub() lblToken.Text = strToken)
                     qtdNFSenviar = qtdNFSenviar - 1
                     lblQtdNfs.Invoke(Sub() lblQtdNfs.Text = qtdNFSenviar)
 
@@ -290,37 +288,34 @@ Public Class Form1
                     setText("Update NF Enviada")
                     bd.execSqlUpdate(strUpdate, "RM")
 
-                    ' This wait runs on the UI thread through Invoke. It polls getNextInvoice
-                    ' every 500 ms until the reply differs from the number shown before sending.
-                    ' After a failure it waits 3 s and fetches a new token. DoEvents keeps the
-                    ' window responsive meanwhile.
+                    ' This wait runs on the worker, so the window stays responsive. It polls
+                    ' getNextInvoice every 500 ms until the reply differs from the number shown
+                    ' before sending. After a failure it waits 3 s and fetches a new token.
                     Dim numAnterior As Object = txtNumProxNF.Invoke(Function() txtNumProxNF.Text)
-                    txtNumProxNF.Invoke(Sub()
-                                            While numAnterior = txtNumProxNF.Text
-                                                Me.setText("Aguardando retorno de NF Enviada (While auxProxNF)")
-                                                Threading.Thread.Sleep(500)
-                                                Application.DoEvents()
-                                                Try
-                                                    Me.setText("Aguardando retorno de NF Enviada (Try ws.getNextInvoice)")
-                                                    numAnterior = ws.getNextInvoice(strToken)
-                                                    Application.DoEvents()
-                                                Catch ex1 As Exception
-                                                    Me.setText("Exception ao aguardar próxima NF) " & ex1.Message)
-                                                    Threading.Thread.Sleep(3000)
-                                                    Application.DoEvents()
-                                                    Try
-                                                        Me.setText("Após erro NF - Buscando token")
-                                                        strToken = ws.getToken("<USUARIO>", "<SENHA>")
-                                                        Application.DoEvents()
-                                                    Catch ex2 As Exception
-                                                    End Try
-                                                End Try
-                                                Application.DoEvents()
-                                            End While
-                                            ' The tile now shows the new next number, which
-                                            ' becomes the baseline for the next invoice's wait.
-                                            txtNumProxNF.Text = numAnterior
-                                        End Sub)
+                    While numAnterior = txtNumProxNF.Invoke(Function() txtNumProxNF.Text)
+                        Me.setText("Aguardando retorno de NF Enviada (While auxProxNF)")
+                        Threading.Thread.Sleep(500)
+                        Application.DoEvents()
+                        Try
+                            Me.setText("Aguardando retorno de NF Enviada (Try ws.getNextInvoice)")
+                            numAnterior = ws.getNextInvoice(strToken)
+                            Application.DoEvents()
+                        Catch ex1 As Exception
+                            Me.setText("Exception ao aguardar próxima NF) " & ex1.Message)
+                            Threading.Thread.Sleep(3000)
+                            Application.DoEvents()
+                            Try
+                                Me.setText("Após erro NF - Buscando token")
+                                strToken = ws.getToken("<USUARIO>", "<SENHA>")
+                                Application.DoEvents()
+                            Catch ex2 As Exception
+                            End Try
+                        End Try
+                        Application.DoEvents()
+                    End While
+                    ' The tile now shows the new next number, which becomes the baseline for the
+                    ' next invoice's wait.
+                    txtNumProxNF.Invoke(Sub() txtNumProxNF.Text = numAnterior)
 
                 Else
                     Me.setText("NF Não Enviada com sucesso: " & strResultado)
@@ -333,7 +328,7 @@ Public Class Form1
 
             Catch ex As Exception
                 setText("ERRO NF: " & dadosNF.NumeroNota & " - " & ex.Message)
-                MetroFramework.MetroMessageBox.Show(Me, "Erro ao importar nota - " & ex.Message, "Erro comunicação Prefeitura", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Me.Invoke(Sub() MetroFramework.MetroMessageBox.Show(Me, "Erro ao importar nota - " & ex.Message, "Erro comunicação Prefeitura", MessageBoxButtons.OK, MessageBoxIcon.Error))
                 btnIntegrar.Invoke(Sub() btnIntegrar.Enabled = True)
                 btnConsultarNFS.Invoke(Sub() btnConsultarNFS.Enabled = True)
                 progAtualizarPendentes.Invoke(Sub() progAtualizarPendentes.Visible = False)
@@ -376,7 +371,7 @@ Public Class Form1
         atualizaDados()
         progAtualizarPendentes.Invoke(Sub() progAtualizarPendentes.Visible = False)
         btnConsultarNFS.Invoke(Sub() btnConsultarNFS.Enabled = True)
-        btnIntegrar.Invoke(Sub() btnIntegrar.Enabled = True)
+        btnIntegrar.Invoke(Sub() btnIntegrar.Enabled = CInt(lblQtdNfs.Text) > 0)
     End Sub
 
     Private Sub dtgNFS_RowHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dtgNFS.RowHeaderMouseClick

@@ -69,9 +69,10 @@ Public Class frmAuth
             ' FindOne returns Nothing when no account matches. The next line then throws, and the
             ' outer Catch leaves binFlag False.
             sr = searcher.FindOne
+            Dim entradaUsuario As DirectoryEntry = sr.GetDirectoryEntry()
 
             ' Loop useres to check group membership
-            For Each memberOf As String In sr.GetDirectoryEntry().Properties("memberof").Value
+            For Each memberOf As String In entradaUsuario.Properties("memberof")
                 rs = memberOf
                 Dim addArray() As String = rs.Split(",")
                 Try
@@ -84,8 +85,11 @@ Public Class frmAuth
                 Catch ex As Exception
                 End Try
             Next
+            entradaUsuario.Dispose()
         Catch exc As Exception
         End Try
+        searcher.Dispose()
+        dirEntry.Dispose()
 
         '=====FIM DAS CONFIGURAÇÕES LDAP=====
 
@@ -94,7 +98,7 @@ Public Class frmAuth
 
         If binFlag = True Then
         Else
-            MetroFramework.MetroMessageBox.Show(Me, "Usuário " + strUser + " não permitido!", "Erro de Autenticação", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Invoke(Sub() MetroFramework.MetroMessageBox.Show(Me, "Usuário " + strUser + " não permitido!", "Erro de Autenticação", MessageBoxButtons.OK, MessageBoxIcon.Error))
             Invoke(New CloseFormInvoker(Sub() Me.Close()))
         End If
 

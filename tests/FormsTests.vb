@@ -11,6 +11,8 @@ Public Class FormsTests
     Private ReadOnly ws As New NFSePresconInformatica
 
     Public Sub New()
+        ' As under a debugger on Windows: a control touched from a thread other than its own throws.
+        Control.CheckForIllegalCrossThreadCalls = True
         RecriarBanco()
     End Sub
 
@@ -29,20 +31,27 @@ Public Class FormsTests
         Return New clConn().consultarTMOVNFEstacionamento()
     End Function
 
-    ''' <summary>Pumps the test thread's messages, which the forms' workers invoke, until the condition holds.</summary>
-    Private Shared Sub Aguardar(condicao As Func(Of Boolean))
+    ''' <summary>
+    ''' Pumps the test thread's messages, which the forms' workers invoke, until the condition holds,
+    ''' and returns the longest time that one pump kept the window busy.
+    ''' </summary>
+    Private Shared Function Aguardar(condicao As Func(Of Boolean)) As TimeSpan
         Dim limite = Date.Now.AddSeconds(60)
+        Dim maisLonga = TimeSpan.Zero
         While Not condicao() AndAlso Date.Now < limite
+            Dim relogio = Stopwatch.StartNew()
             Application.DoEvents()
+            If relogio.Elapsed > maisLonga Then maisLonga = relogio.Elapsed
             Threading.Thread.Sleep(20)
         End While
         Assert.True(condicao(), "timed out")
-    End Sub
+        Return maisLonga
+    End Function
 
     ''' <summary>Waits until Form1's workers (loading, sending) have finished.</summary>
-    Private Shared Sub AguardarForm1(f As Form1)
-        Aguardar(Function() Not f.BackgroundWorker2.IsBusy AndAlso Not f.workerEnviaNF.IsBusy)
-    End Sub
+    Private Shared Function AguardarForm1(f As Form1) As TimeSpan
+        Return Aguardar(Function() Not f.BackgroundWorker2.IsBusy AndAlso Not f.workerEnviaNF.IsBusy)
+    End Function
 
     Private Shared Function AbrirForm1() As Form1
         Dim f = Global.importaNFZennotia.My.MyProject.Forms.Form1
@@ -62,6 +71,25 @@ Public Class FormsTests
         AguardarForm1(f)
     End Sub
 
+    ''' <summary>Signs in as the given user of the directory.</summary>
+    Private Shared Function Entrar(usuario As String) As frmAuth
+        Dim auth = Global.importaNFZennotia.My.MyProject.Forms.frmAuth
+        ' Mono reads the user name once per process, so the directory's other users are set on the form.
+        GetType(frmAuth).GetField("strUser", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(auth, usuario)
+        auth.Show()
+        auth.btnLogin.PerformClick()
+        Return auth
+    End Function
+
+    <Fact>
+    Public Sub J1_a_user_whose_only_group_is_the_finance_group_is_admitted()
+        Dim auth = Entrar("tesoureiro")
+        Dim f = Global.importaNFZennotia.My.MyProject.Forms.Form1
+        Assert.True(f.Visible)
+        Assert.False(auth.Visible)
+        AguardarForm1(f)
+    End Sub
+
     <Fact>
     Public Sub J1_Login_of_a_user_outside_the_finance_group_is_refused_and_closes_frmAuth()
         Dim mensagens As New List(Of String)
@@ -73,11 +101,7 @@ Public Class FormsTests
                                         Next
                                     End Sub
             fechar.Start()
-            Dim auth = Global.importaNFZennotia.My.MyProject.Forms.frmAuth
-            ' Mono reads the user name once per process, so the directory's other user is set on the form.
-            GetType(frmAuth).GetField("strUser", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(auth, "visitante")
-            auth.Show()
-            auth.btnLogin.PerformClick()
+            Dim auth = Entrar("visitante")
             Assert.Single(mensagens)
             Assert.True(auth.IsDisposed)
             Assert.Empty(Application.OpenForms.OfType(Of Form1)())
@@ -100,7 +124,8 @@ Public Class FormsTests
     Public Sub J3_Integrar_sends_and_marks_each_invoice_and_a_refused_one_stops_the_batch()
         Dim f = AbrirForm1()
         f.btnIntegrar.PerformClick()
-        AguardarForm1(f)
+        ' The wait for the service's next number, 500 ms a poll, does not hold up the window.
+        Assert.True(AguardarForm1(f) < TimeSpan.FromMilliseconds(500))
         Assert.Equal(0, Pendentes().Rows.Count)
         Assert.Equal("0", f.lblQtdNfs.Text)
         Assert.Equal(ws.getNextInvoice(ws.getToken("<USUARIO>", "<SENHA>")), f.txtNumProxNF.Text)

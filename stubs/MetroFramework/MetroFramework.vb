@@ -7,11 +7,6 @@ End Enum
 
 Public NotInheritable Class MetroMessageBox
     Public Shared Function Show(owner As IWin32Window, text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
-        ' The box is shown on the thread that owns the window, as callers run on worker threads.
-        Dim ownerControl = TryCast(owner, Control)
-        If ownerControl IsNot Nothing AndAlso ownerControl.InvokeRequired Then
-            Return ownerControl.Invoke(Function() MessageBox.Show(owner, text, caption, buttons, icon))
-        End If
         Return MessageBox.Show(owner, text, caption, buttons, icon)
     End Function
 End Class
