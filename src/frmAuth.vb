@@ -69,10 +69,9 @@ Public Class frmAuth
             ' FindOne returns Nothing when no account matches. The next line then throws, and the
             ' outer Catch leaves binFlag False.
             sr = searcher.FindOne
-            Dim entradaUsuario As DirectoryEntry = sr.GetDirectoryEntry()
 
             ' Loop useres to check group membership
-            For Each memberOf As String In entradaUsuario.Properties("memberof")
+            For Each memberOf As String In sr.GetDirectoryEntry().Properties("memberof")
                 rs = memberOf
                 Dim addArray() As String = rs.Split(",")
                 Try
@@ -85,11 +84,8 @@ Public Class frmAuth
                 Catch ex As Exception
                 End Try
             Next
-            entradaUsuario.Dispose()
         Catch exc As Exception
         End Try
-        searcher.Dispose()
-        dirEntry.Dispose()
 
         '=====FIM DAS CONFIGURAÇÕES LDAP=====
 
