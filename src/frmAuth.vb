@@ -95,7 +95,7 @@ Public Class frmAuth
         If binFlag = True Then
         Else
             Invoke(Sub() MetroFramework.MetroMessageBox.Show(Me, "Usuário " + strUser + " não permitido!", "Erro de Autenticação", MessageBoxButtons.OK, MessageBoxIcon.Error))
-            Invoke(New CloseFormInvoker(Sub() Me.Close()))
+            Invoke(New MethodInvoker(Sub() Me.Close()))
         End If
 
 
