@@ -21,7 +21,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub MetroButton1_Click(sender As Object, e As EventArgs) Handles btnConsultarNFS.Click
+    Private Sub btnConsultarNFS_Click(sender As Object, e As EventArgs) Handles btnConsultarNFS.Click
         ' RunWorkerAsync throws if the worker is still busy; the button stays disabled while it
         ' runs.
         BackgroundWorker2.RunWorkerAsync()

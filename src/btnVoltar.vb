@@ -1,7 +1,7 @@
 Public Class btnVoltar
 
     'Utilizando "Nome da Classe" como proc.
-    Private Sub Form2_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub btnVoltar_Load(sender As Object, e As EventArgs) Handles Me.Load
     End Sub
 
     'Declaração com passagem de parametros

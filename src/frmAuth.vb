@@ -6,7 +6,7 @@ Public Class frmAuth
     Private binFlag As Boolean
 
     'Utilizando "Nome da Classe" como proc.
-    Private Sub Form3_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmAuth_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Text = "Autenticando usuário: " + strUser
     End Sub
 
