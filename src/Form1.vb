@@ -161,7 +161,7 @@ Public Class Form1
         Dim bd As New clConn
 
         setText("Instanciando clGeral")
-        Dim exc As New clGeral
+        Dim geral As New clGeral
 
         setText("buscando Valor nfSoma")
         ' Starts from the total computed by atualizaDados; if that step failed it is 0.
@@ -188,8 +188,8 @@ Public Class Form1
             Dim dadosNF As New cDadosNF
             dadosNF.im = linha.Item("im")
             dadosNF.NumeroNota = linha.Item("NumeroNota")
-            exc.dateTime = CDate(linha.Item("DataEmissao"))
-            dadosNF.DataEmissao = Replace(exc.fData(False), "'", "")
+            geral.dateTime = CDate(linha.Item("DataEmissao"))
+            dadosNF.DataEmissao = Replace(geral.fData(False), "'", "")
             dadosNF.NomeTomador = linha.Item("NomeTomador")
             dadosNF.tipoDocTomador = linha.Item("tipoDocTomador")
             ' Removes the punctuation from the document, e.g. "12.345.678/0001-90" becomes
