@@ -89,8 +89,8 @@ Public Class Form1
 
         btnIntegrar.Invoke(Sub() btnIntegrar.Enabled = False)
 
-        ' -1 disables the timeout, so a stalled service call blocks this worker indefinitely.
-        ws.Timeout = -1
+        ' With no timeout, a stalled service call blocks this worker indefinitely.
+        ws.Timeout = Threading.Timeout.Infinite
 
         ' A failure here is only reported; loading the pending invoices still runs with whatever
         ' token was held before.
@@ -179,9 +179,9 @@ Public Class Form1
 
         For Each linha As DataRow In dt.Rows
             setText("Instanciando webservice: NFSePresconInformatica")
-            ' A new proxy is created per invoice. Timeout -1 means the calls never time out.
+            ' A new proxy is created per invoice, and its calls never time out.
             ws = New NFSePresconInformatica
-            ws.Timeout = -1
+            ws.Timeout = Threading.Timeout.Infinite
 
             setText("Instanciando clDadosNF")
 
