@@ -65,12 +65,10 @@ Public Class Form1
     ''' move it to the previous day.
     ''' </summary>
     Private Shared Function ConvertJsonDateToDateString(ByVal m As Match) As String
-        Dim result As String = String.Empty
         Dim dt As DateTime = New DateTime(1970, 1, 1)
         dt = dt.AddMilliseconds(Long.Parse(m.Groups(1).Value))
         dt = dt.ToLocalTime()
-        result = dt.ToString("yyyy-MM-dd")
-        Return result
+        Return dt.ToString("yyyy-MM-dd")
     End Function
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -112,16 +110,14 @@ Public Class Form1
         Try
 
             Dim bd As New clConn
-            Dim dt As New DataTable
-
-            dt = bd.consultarTMOVNFEstacionamento
+            Dim dt As DataTable = bd.consultarTMOVNFEstacionamento
 
             dtgNFS.Invoke(Sub()
                               dtgNFS.DataSource = dt
                           End Sub)
 
             For Each linha As DataRow In dt.Rows
-                qtdNFs = CInt(qtdNFs) + 1
+                qtdNFs += 1
                 somaNFs += linha.Item("valorTotalNota")
             Next
 
@@ -167,12 +163,10 @@ Public Class Form1
         ' Starts from the total computed by atualizaDados; if that step failed it is 0.
         Dim nfSoma As Decimal = somaInicial
 
-        Dim dt As New DataTable
-
         setText("Consultando NFS na base local: consultarTMOVNFEstacionamento")
         ' Re-queries the database instead of using the grid, so only currently pending rows are
         ' sent.
-        dt = bd.consultarTMOVNFEstacionamento()
+        Dim dt As DataTable = bd.consultarTMOVNFEstacionamento()
 
         Dim qtdNFSenviar As Integer = dt.Rows.Count
 
@@ -280,7 +274,7 @@ Public Class Form1
                     qtdNFSenviar = qtdNFSenviar - 1
                     lblQtdNfs.Invoke(Sub() lblQtdNfs.Text = qtdNFSenviar)
 
-                    nfSoma = nfSoma - CDec(valorTotalNota)
+                    nfSoma = nfSoma - valorTotalNota
                     lblNFSoma.Invoke(Sub() lblNFSoma.Text = nfSoma)
                     ' Marks the movement as exported only after a success reply. If this update
                     ' throws, the catch below ends the whole batch.
@@ -354,7 +348,7 @@ Public Class Form1
 
     Public Async Function pause() As Task(Of Boolean)
 
-        While 2 = 2
+        While True
 
             Threading.Thread.Sleep(2000)
 
