@@ -22,7 +22,7 @@ Public Class frmAuth
         Me.btnLogin.Hide()
 
         'Isso fica rodando infinitamente enquanto um background processa o login
-        While BackgroundWorker1.IsBusy = True
+        While BackgroundWorker1.IsBusy
 
             ' binFlag is read only after the worker has finished.
             Application.DoEvents()
@@ -31,7 +31,7 @@ Public Class frmAuth
 
         '---- Fim ----
 
-        If binFlag = True Then
+        If binFlag Then
             My.Forms.Form1.Show()
             Me.Hide()
         End If
@@ -50,8 +50,6 @@ Public Class frmAuth
         strUser = Mid(strUser, InStr(1, strUser, "\") + 1)
 
         Dim sr As SearchResult
-        Dim de As Collections.Hashtable
-        Dim rs As String
 
 
         Try
@@ -64,7 +62,6 @@ Public Class frmAuth
             searcher.Filter = ("sAMAccountName=" & strUser)
 
             'o método FindOne retorna todas as propriedades carregadas
-            de = New Collections.Hashtable
             binFlag = False
             ' FindOne returns Nothing when no account matches. The next line then throws, and the
             ' outer Catch leaves binFlag False.
@@ -72,8 +69,7 @@ Public Class frmAuth
 
             ' Loop useres to check group membership
             For Each memberOf As String In sr.GetDirectoryEntry().Properties("memberof")
-                rs = memberOf
-                Dim addArray() As String = rs.Split(",")
+                Dim addArray() As String = memberOf.Split(",")
                 Try
                     ' Each entry is a distinguished name such as "CN=SPS -
                     ' Financeiro,OU=A,OU=B,DC=corp,DC=example", where parts 3 and 4 rebuild
@@ -92,8 +88,7 @@ Public Class frmAuth
         Threading.Thread.Sleep(2000)
         Application.DoEvents()
 
-        If binFlag = True Then
-        Else
+        If Not binFlag Then
             Invoke(Sub() MetroFramework.MetroMessageBox.Show(Me, "Usuário " + strUser + " não permitido!", "Erro de Autenticação", MessageBoxButtons.OK, MessageBoxIcon.Error))
             Invoke(New MethodInvoker(Sub() Me.Close()))
         End If
