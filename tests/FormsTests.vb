@@ -61,7 +61,7 @@ Public Class FormsTests
     End Function
 
     <Fact>
-    Public Sub J1_Login_of_a_finance_member_opens_Form1_and_hides_frmAuth()
+    Public Sub Login_of_a_finance_member_opens_Form1_and_hides_frmAuth()
         Dim auth = Global.importaNFZennotia.My.MyProject.Forms.frmAuth
         auth.Show()
         auth.btnLogin.PerformClick()
@@ -82,7 +82,7 @@ Public Class FormsTests
     End Function
 
     <Fact>
-    Public Sub J1_a_user_whose_only_group_is_the_finance_group_is_admitted()
+    Public Sub A_user_whose_only_group_is_the_finance_group_is_admitted()
         Dim auth = Entrar("tesoureiro")
         Dim f = Global.importaNFZennotia.My.MyProject.Forms.Form1
         Assert.True(f.Visible)
@@ -91,7 +91,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub J1_Login_of_a_user_outside_the_finance_group_is_refused_and_closes_frmAuth()
+    Public Sub Login_of_a_user_outside_the_finance_group_is_refused_and_closes_frmAuth()
         Dim mensagens As New List(Of String)
         Using fechar As New Timer With {.Interval = 200}
             AddHandler fechar.Tick, Sub()
@@ -109,7 +109,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Load_shows_the_services_answers_and_the_pending_invoices()
+    Public Sub Load_shows_the_services_answers_and_the_pending_invoices()
         Dim f = AbrirForm1()
         Assert.Equal(ws.getActivity(f.lblToken.Text), f.lblAtividade.Text)
         Assert.Equal(ws.getNextInvoice(f.lblToken.Text), f.txtNumProxNF.Text)
@@ -121,7 +121,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub J3_Integrar_sends_and_marks_each_invoice_and_a_refused_one_stops_the_batch()
+    Public Sub Integrar_sends_and_marks_each_invoice_and_a_refused_one_stops_the_batch()
         Dim f = AbrirForm1()
         f.btnIntegrar.PerformClick()
         ' The wait for the service's next number, 500 ms a poll, does not hold up the window.
@@ -149,7 +149,7 @@ Public Class FormsTests
     End Function
 
     <Fact>
-    Public Sub J4_a_row_header_opens_the_invoice_Voltar_changes_nothing_and_Salvar_marks_it_exported()
+    Public Sub A_row_header_opens_the_invoice_Voltar_changes_nothing_and_Salvar_marks_it_exported()
         Dim f = AbrirForm1()
         Dim voltar = AbrirNota(f, 0)
         Assert.Equal("Editando NF: 101", voltar.Text)
@@ -168,7 +168,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub J5_the_link_at_the_top_right_closes_the_programs_forms()
+    Public Sub The_link_at_the_top_right_closes_the_programs_forms()
         Dim f = AbrirForm1()
         f.MetroLink1.PerformClick()
         Assert.True(f.IsDisposed)
